@@ -32,7 +32,7 @@ Public Class FrmSchedule
             MsgBox("Internet Connection not present. Trans-Roster is currently working offline." & _
             vbCrLf & "Check sheet may not be available for current mileage. " & vbCrLf & "Establish internet connection and try again.")
         End Try
-        Piclogo.Image = Image.FromFile(CurDir() & "\img\logo.bmp")
+        Piclogo.Image = Image.FromFile(CurDir() & "/img/logo.bmp")
         StrSchedText = "Auto Maintenance Schedule"
         LblMileage.Text = StrSchedText
         ShowWarnMessage()

@@ -3,7 +3,7 @@ Imports System.Data.SqlClient
 Imports Microsoft.VisualBasic
 Imports System.Runtime.InteropServices
 Imports IDAuto
-Module ModMain
+Public Module ModMain
     Public BoolEval As Boolean
     Public StrLogFile As String
     Public StrLogo As String
@@ -18,6 +18,26 @@ Module ModMain
     Public DtmLogDate As Date
     Public IntMileage As Integer
     Public Autos As New IDAuto.IDAuto
+    ''' <summary>
+    ''' Opens the schedule at the service miles of each auto whose mileage, carried forward from
+    ''' its last date at its daily average, has reached them.
+    ''' </summary>
+    <STAThread()> _
+    Sub Main()
+        GetSettings()
+        Autos.LoadAutos()
+        For Each Autos.xAuto In Autos.AutoList
+            Autos.CurrentMileage = Autos.xAuto.ChildNodes.Item(4).InnerText
+            Autos.AverageMiles = Autos.xAuto.ChildNodes.Item(5).InnerText
+            Autos.ServiceDate = Autos.xAuto.ChildNodes.Item(6).InnerText
+            Autos.ServiceMiles = Autos.xAuto.ChildNodes.Item(7).InnerText
+            If Autos.CurrentMileage + (DateDiff(DateInterval.Day, Autos.ServiceDate, Today) * Autos.AverageMiles) >= Autos.ServiceMiles Then
+                IntMileage = Autos.ServiceMiles
+                Dim Schedule As New FrmSchedule
+                Schedule.ShowDialog()
+            End If
+        Next
+    End Sub
     ''' <summary>
     ''' Resets BoolEval, then fills the globals from settings.xml.
     ''' </summary>

@@ -4,7 +4,7 @@ Public Class FrmMain
 
     Private Sub FrmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' CurDir is the working directory, which is not always the program folder.
-        Piclogo.Image = Image.FromFile(CurDir() & "\img\logo.bmp")
+        Piclogo.Image = Image.FromFile(CurDir() & "/img/logo.bmp")
 
 
         GetSettings()
@@ -148,6 +148,21 @@ Public Class FrmMain
         ComboAutoComplete(CmbModels)
         ' Marks the key handled so the combo does not also insert the character.
         eventArgs.Handled = True
+    End Sub
+
+    ''' <summary>
+    ''' Completes the combo's text to the first item that begins with the letters typed so far,
+    ''' the completed part selected so the next key replaces it. It runs once the key press has
+    ''' reached the text.
+    ''' </summary>
+    Private Sub ComboAutoComplete(ByVal cmb As ComboBox)
+        BeginInvoke(New MethodInvoker(Sub()
+                                          Dim StrTyped As String = cmb.Text.Substring(0, cmb.SelectionStart)
+                                          Dim IntFound As Integer = cmb.FindString(StrTyped)
+                                          If StrTyped = "" Or IntFound < 0 Then Exit Sub
+                                          cmb.SelectedIndex = IntFound
+                                          cmb.Select(StrTyped.Length, cmb.Text.Length - StrTyped.Length)
+                                      End Sub))
     End Sub
 
     Private Sub LoadAutos()
