@@ -8,6 +8,10 @@ Public Class FrmMain
 
 
         GetSettings()
+        If Not BoolRegistered Then
+            Dim Activate As New FrmActivate
+            Activate.ShowDialog()
+        End If
 
         LblLink.Text = StrIndexPath
 
