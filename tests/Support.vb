@@ -60,6 +60,7 @@ Public Module Support
     Public Function OpenMain(ByVal Answers As Dialogs) As WindowsApplication2.FrmMain
         Answers.Add(New Action(Of Form)(AddressOf CancelActivation))
         Answers.Add(DialogResult.OK)
+        AutoReminder.ModMain.Autos = New IDAuto.IDAuto
         Dim Main As New WindowsApplication2.FrmMain
         Main.Show()
         Pump()
@@ -101,7 +102,7 @@ Public Class Dialogs
     End Property
 
     Private Sub Watch_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Watch.Tick
-        For Each Open As Form In Application.OpenForms.Cast(Of Form)().ToList()
+        For Each Open As Form In Application.OpenForms.Cast(Of Form)().Reverse().ToList()
             If Not Open.Modal OrElse Not Open.Visible OrElse Answered.Contains(Open) Then Continue For
             Answered.Add(Open)
             Dim Text As FieldInfo = Open.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
