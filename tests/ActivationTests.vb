@@ -1,4 +1,3 @@
-Imports System.Net
 Imports System.Xml
 
 ''' <summary>Activation (T11): FrmActivate as transroster shows it at start, with the stand-in web server.</summary>
@@ -17,11 +16,7 @@ Public Class ActivationTests
         For Each Message As Object In Messages
             Answers.Add(Message)
         Next
-        AutoReminder.ModMain.Autos = New IDAuto.IDAuto
-        Dim Main As New WindowsApplication2.FrmMain
-        Main.Show()
-        Pump()
-        Return Main
+        Return ShowMain()
     End Function
 
     <Theory>
@@ -69,20 +64,15 @@ Public Class ActivationTests
     <Fact>
     Public Sub T11_WithoutTheSiteActivationIsDisabled()
         LayFolder()
-        Dim Proxy As IWebProxy = WebRequest.DefaultWebProxy
-        ' Nothing listens on port 1: the site cannot be reached.
-        WebRequest.DefaultWebProxy = New WebProxy("http://127.0.0.1:1")
-        Try
-            Using Answers As New Dialogs(DialogResult.OK)
-                Dim Activation As New WindowsApplication2.FrmActivate
-                Activation.Show()
-                Pump()
-                Assert.Equal("Connection not present." & vbCrLf & "Please connect to the internet prior to registration.", Answers.Seen(0))
-                Assert.False(Ctl(Of Button)(Activation, "CmdRegister").Enabled)
-                Activation.Hide()
-            End Using
-        Finally
-            WebRequest.DefaultWebProxy = Proxy
-        End Try
+        Offline(Sub()
+                    Using Answers As New Dialogs(DialogResult.OK)
+                        Dim Activation As New WindowsApplication2.FrmActivate
+                        Activation.Show()
+                        Pump()
+                        Assert.Equal("Connection not present." & vbCrLf & "Please connect to the internet prior to registration.", Answers.Seen(0))
+                        Assert.False(Ctl(Of Button)(Activation, "CmdRegister").Enabled)
+                        Activation.Hide()
+                    End Using
+                End Sub)
     End Sub
 End Class

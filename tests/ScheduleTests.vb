@@ -1,4 +1,3 @@
-Imports System.Net
 Imports System.Reflection
 
 ''' <summary>The schedule window (S1-S3) and autoreminder's check (R1), with the stand-in web server.</summary>
@@ -46,20 +45,15 @@ Public Class ScheduleTests
     Public Sub S1_OfflineKeepsTheOldSchedule()
         Dim Folder As String = LayFolder()
         Dim Before As String = File.ReadAllText(Path.Combine(Folder, "schedule.xml"))
-        Dim Proxy As IWebProxy = WebRequest.DefaultWebProxy
-        ' Nothing listens on port 1: the site cannot be reached.
-        WebRequest.DefaultWebProxy = New WebProxy("http://127.0.0.1:1")
-        Try
-            Using Answers As New Dialogs(DialogResult.OK, DialogResult.OK)
-                Dim Schedule = OpenSchedule(30000)
-                Assert.StartsWith("Internet Connection not present. Trans-Roster is currently working offline.", Answers.Seen(0))
-                Assert.Equal(Before, File.ReadAllText(Path.Combine(Folder, "schedule.xml")))
-                Assert.Equal(30, Schedule.CmbMileage.Items.Count)
-                Schedule.Close()
-            End Using
-        Finally
-            WebRequest.DefaultWebProxy = Proxy
-        End Try
+        Offline(Sub()
+                    Using Answers As New Dialogs(DialogResult.OK, DialogResult.OK)
+                        Dim Schedule = OpenSchedule(30000)
+                        Assert.StartsWith("Internet Connection not present. Trans-Roster is currently working offline.", Answers.Seen(0))
+                        Assert.Equal(Before, File.ReadAllText(Path.Combine(Folder, "schedule.xml")))
+                        Assert.Equal(30, Schedule.CmbMileage.Items.Count)
+                        Schedule.Close()
+                    End Using
+                End Sub)
     End Sub
 
     <Fact>

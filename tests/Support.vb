@@ -43,11 +43,9 @@ Public Module Support
     End Function
 
     ''' <summary>Raises KeyPress on a control, as a key typed into it does before the key reaches its text.</summary>
-    Public Function PressKey(ByVal Target As Control, ByVal Key As Char) As Boolean
-        Dim e As New KeyPressEventArgs(Key)
-        GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Target, New Object() {e})
-        Return e.Handled
-    End Function
+    Public Sub PressKey(ByVal Target As Control, ByVal Key As Char)
+        GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Target, New Object() {New KeyPressEventArgs(Key)})
+    End Sub
 
     ''' <summary>Lets the form's queued work run.</summary>
     Public Sub Pump()
@@ -60,6 +58,11 @@ Public Module Support
     Public Function OpenMain(ByVal Answers As Dialogs) As WindowsApplication2.FrmMain
         Answers.Add(New Action(Of Form)(AddressOf CancelActivation))
         Answers.Add(DialogResult.OK)
+        Return ShowMain()
+    End Function
+
+    ''' <summary>Shows transroster's main window as a new start of the program does.</summary>
+    Public Function ShowMain() As WindowsApplication2.FrmMain
         AutoReminder.ModMain.Autos = New IDAuto.IDAuto
         Dim Main As New WindowsApplication2.FrmMain
         Main.Show()
@@ -69,6 +72,17 @@ Public Module Support
 
     Public Sub CancelActivation(ByVal Activate As Form)
         Ctl(Of Button)(Activate, "CmdCancel").PerformClick()
+    End Sub
+
+    ''' <summary>Runs the test's steps with the web sites out of reach: nothing listens on port 1.</summary>
+    Public Sub Offline(ByVal Steps As Action)
+        Dim Proxy As Net.IWebProxy = Net.WebRequest.DefaultWebProxy
+        Net.WebRequest.DefaultWebProxy = New Net.WebProxy("http://127.0.0.1:1")
+        Try
+            Steps()
+        Finally
+            Net.WebRequest.DefaultWebProxy = Proxy
+        End Try
     End Sub
 End Module
 
@@ -94,12 +108,6 @@ Public Class Dialogs
     Public Sub Add(ByVal Answer As Object)
         Answers.Enqueue(Answer)
     End Sub
-
-    Public ReadOnly Property Left As Integer
-        Get
-            Return Answers.Count
-        End Get
-    End Property
 
     Private Sub Watch_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Watch.Tick
         For Each Open As Form In Application.OpenForms.Cast(Of Form)().Reverse().ToList()
