@@ -6,6 +6,7 @@ Public Class IDAutoTests
     <Theory>
     <InlineData(12000, 15000, 20000)>
     <InlineData(15000, 15000, 20000)>
+    <InlineData(150000, 150000, 150000)>
     Public Sub ScheduleFindsTheFirstEntryAtOrAboveTheMileageAndTheOneAfter(ByVal Mileage As Integer, ByVal Service As Integer, ByVal NextService As Integer)
         LayFolder()
         Dim Auto As New IDAuto.IDAuto With {.CurrentMileage = Mileage}
@@ -18,6 +19,9 @@ Public Class IDAutoTests
         Dim Auto As New IDAuto.IDAuto With {.CurrentMileage = 12000, .AverageMiles = 30}
         ' 1000 miles at 30 a day: 33.3 days, rounded to 33.
         Assert.Equal(Today.AddDays(33), CDate(Auto.GetServiceDate(13000)))
+        ' No miles a day: never due.
+        Auto.AverageMiles = 0
+        Assert.Equal(Date.MaxValue.Date, CDate(Auto.GetServiceDate(13000)))
     End Sub
 
     <Fact>

@@ -222,9 +222,9 @@ Public Class IDAuto
                     Select Case ConfirmRemove
                         Case 6
                             xDoc.Item("autos").RemoveChild(xAuto)
-                            ' The log file is removed before autos.xml is saved. Any error from
-                            ' here on reaches the catch, and the removal is not saved.
-                            Kill(CurDir() & "\logs\" & val & ".txt")
+                            ' The log file, if there is one, is removed before autos.xml is saved.
+                            ' Any error from here on reaches the catch, and the removal is not saved.
+                            If Dir(CurDir() & "\logs\" & val & ".txt") <> "" Then Kill(CurDir() & "\logs\" & val & ".txt")
                             MsgBox(val & "# successfully removed.", MsgBoxStyle.OkOnly + MsgBoxStyle.Information)
                         Case 7
                             ' Leaves without saving, so no change from this call is written.
@@ -286,15 +286,14 @@ Public Class IDAuto
         Dim i As Long = 0
         ' Finds the first schedule entry whose first attribute is at least CurrentMileage; the
         ' entry after it gives LngNextMiles. With entries 3000, 6000 and 9000 and a mileage of
-        ' 4500, the results are 6000 and 9000. The mileage must not exceed the last entry, and a
-        ' matching entry must have one after it.
+        ' 4500, the results are 6000 and 9000. At or past the last entry, both are the last entry.
         Do
             xMileage = xDoc.DocumentElement.ChildNodes(i)
             ' Val returns 0 for text that does not start with a number.
             LngMiles = Val(xMileage.Attributes(0).Value)
             i = i + 1
-        Loop Until LngMiles >= CurrentMileage
-        xMileage = xDoc.DocumentElement.ChildNodes(i)
+        Loop Until LngMiles >= CurrentMileage Or i = MileageList.Count
+        If i < MileageList.Count Then xMileage = xDoc.DocumentElement.ChildNodes(i)
 
         LngNextMiles = Val(xMileage.Attributes(0).Value)
     End Sub
@@ -302,10 +301,14 @@ Public Class IDAuto
     Public Function GetServiceDate(ByVal IntMiles As Integer)
         IntDiff = IntMiles - CurrentMileage
         ' Assigning the Double quotient to an Integer rounds it. For example, 1000 miles left at
-        ' 30 a day gives 33.33, stored as 33 days. An AverageMiles of zero overflows here, and a
-        ' mileage already past IntMiles gives a date in the past.
-        IntDateAdd = IntDiff / AverageMiles
-        DtmNextServiceDate = DateAdd(DateInterval.Day, IntDateAdd, Today)
+        ' 30 a day gives 33.33, stored as 33 days. An AverageMiles of zero never gets there: the
+        ' last date there is. A mileage already past IntMiles gives a date in the past.
+        If AverageMiles = 0 Then
+            DtmNextServiceDate = Date.MaxValue.Date
+        Else
+            IntDateAdd = IntDiff / AverageMiles
+            DtmNextServiceDate = DateAdd(DateInterval.Day, IntDateAdd, Today)
+        End If
         IntDifDays = DateDiff(DateInterval.Day, Today, DtmNextServiceDate)
         ServiceDate = DtmNextServiceDate
         Return ServiceDate
