@@ -132,7 +132,12 @@ Public Class MainWindowTests
             Assert.Equal({"2016", "HONDA", "CIVIC", "VIN9", "13000", "40", CStr(Today), "15000", "False"},
                          Autos(0).ChildNodes.Cast(Of XmlNode).Select(Function(n) n.InnerText))
             Assert.Equal("VIN2", Autos(1)("vin").InnerText)
-            Assert.StartsWith("2016 HONDA CIVIC VIN# VIN1 Maintenance Log", File.ReadAllText(Path.Combine(Folder, "logs", "VIN1.txt")))
+            Dim Log As String = Path.Combine(Folder, "logs", "VIN1.txt")
+            Assert.StartsWith("2016 HONDA CIVIC VIN# VIN1 Maintenance Log", File.ReadAllText(Log))
+            ' The entries written in the log since stay through the next save.
+            File.AppendAllText(Log, "06/01/2026" & vbTab & "15000" & vbTab & "15000")
+            Ctl(Of Button)(Main, "CmdSave").PerformClick()
+            Assert.EndsWith("06/01/2026" & vbTab & "15000" & vbTab & "15000", File.ReadAllText(Log))
             Main.Hide()
         End Using
     End Sub
@@ -156,6 +161,13 @@ Public Class MainWindowTests
             Assert.Equal({"VIN2"}, LoadAutos(Folder).SelectNodes("/autos/auto/vin").Cast(Of XmlNode).Select(Function(n) n.InnerText))
             Assert.False(File.Exists(Log))
             Assert.Equal({"VIN2"}, Ctl(Of ComboBox)(Main, "CmbAuto").Items.Cast(Of String))
+
+            ' VIN2 has no log yet.
+            Answers.Add(DialogResult.Yes)
+            Answers.Add(DialogResult.OK)
+            Ctl(Of Button)(Main, "CmdDelete").PerformClick()
+            Assert.Equal("VIN2# successfully removed.", Answers.Seen.Last())
+            Assert.Empty(LoadAutos(Folder).SelectNodes("/autos/auto"))
             Main.Hide()
         End Using
     End Sub

@@ -60,11 +60,11 @@ Public Class FrmMain
             Autos.DeleteAuto(CmbAuto.Text)
             Autos.LoadAutos()
             LoadAutos()
-            ' An empty list after deleting makes this throw, which the empty Catch absorbs.
+            ' An empty list after deleting makes this throw; the form then takes a new record.
             CmbAuto.SelectedIndex = 0
 
         Catch
-
+            CmdAdd_Click(CmdAdd, EventArgs.Empty)
         End Try
     End Sub
     Private Sub CmbAuto_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CmbAuto.SelectedIndexChanged
@@ -132,8 +132,8 @@ Public Class FrmMain
         CmbAuto.Enabled = True
 
 
-        ' Output mode replaces any existing file, so after a save this VIN's log holds only the
-        ' header.
+        ' The header starts a new log; an existing log keeps its entries.
+        If Dir(CurDir() & "\logs\" & Autos.VinNumber & ".txt") <> "" Then Exit Sub
         FileOpen(1, CurDir() & "\logs\" & Autos.VinNumber & ".txt", OpenMode.Output)
         Print(1, Autos.Year & " " & Autos.Make & " " & Autos.Model & " VIN# " & Autos.VinNumber & " Maintenance Log")
         Print(1, vbCrLf)
