@@ -116,5 +116,12 @@ Public Class ScheduleTests
             AutoReminder.ModMain.Main()
             Assert.Empty(Answers.Seen)
         End Using
+
+        ' Settings that cannot be read: the error is shown, and the check goes on.
+        File.Delete("settings.xml")
+        Using Answers As New Dialogs(DialogResult.OK)
+            AutoReminder.ModMain.Main()
+            Assert.Equal(1, Answers.Seen.Count)
+        End Using
     End Sub
 End Class

@@ -59,6 +59,22 @@ Public Class TrayTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub Y1_TheTrayStartsWhenItsSettingsCannotBeRead()
+        File.Delete(Path.Combine(LayFolder(), "settings.xml"))
+        Dim Tray As New TrayReminder.FrmTray
+        Using Answers As New Dialogs(DialogResult.OK)
+            Try
+                Tray.Show()
+                Assert.Equal(1, Answers.Seen.Count)
+                Assert.True(Member(Of NotifyIcon)(Tray, "TrayIcon").Visible)
+            Finally
+                Tray.Close()
+                StopAll("autoreminder.exe")
+            End Try
+        End Using
+    End Sub
+
     ''' <summary>Windows named as the tray program's message boxes are, by X window id.</summary>
     Private Function TrayWindows() As String()
         Dim Search As Process = Process.Start(New ProcessStartInfo("xdotool", "search --name ^TrayReminder$") With {.UseShellExecute = False, .RedirectStandardOutput = True})

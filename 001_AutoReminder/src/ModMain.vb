@@ -48,6 +48,7 @@ Public Module ModMain
             xmlDoc.Load("settings.xml")
         Catch
             MsgBox(CStr(Err.Number) & vbCrLf & Err.Description)
+            Exit Sub
         End Try
         ' Settings are read by position: the first child of the root, with its attributes in the
         ' order logo, index path, web path, registered.
@@ -84,17 +85,18 @@ ByVal nShowCmd As Integer) As Integer
             sCommand = "mailto:" & sCommand
         End If
         If Subject <> "" Then
-            sCommand = sCommand & "?subject=" & Subject
+            sCommand = sCommand & "?subject=" & Uri.EscapeDataString(Subject)
         End If
 
         If Body <> "" Then
             sCommand = sCommand & _
                 IIf(Subject = "", "?", "&")
-            sCommand = sCommand & "body=" & Body
+            sCommand = sCommand & "body=" & Uri.EscapeDataString(Body)
         End If
 
         lError = ShellExecute(0&, "open", sCommand, vbNullString, vbNullString, SW_SHOW)
-        OpenEmail = (lError = 0)
+        ' ShellExecute returns above 32 on success.
+        OpenEmail = (lError > 32)
 
     End Function
 #End Region

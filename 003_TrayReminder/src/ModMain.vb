@@ -29,6 +29,7 @@ Module ModMain
             XmlDoc.Load("settings.xml")
         Catch
             MsgBox(CType(Err.Number, String) & vbCrLf & Err.Description)
+            Exit Sub
         End Try
         Dim MyNode As XmlNode
         Dim SubNode As XmlNode
@@ -69,11 +70,11 @@ Module ModMain
         If LCase(Left(TempMailAddress, 7)) <> "mailto:" Then _
             TempMailAddress = "mailto:" & TempMailAddress
         If Subject <> "" Then TempMailAddress = TempMailAddress & "?subject=" & _
-                            Subject
+                            Uri.EscapeDataString(Subject)
         If Body <> "" Then
             TempMailAddress = TempMailAddress & _
                               IIf(Subject = "", "?", "&")
-            TempMailAddress = TempMailAddress & "body=" & Body
+            TempMailAddress = TempMailAddress & "body=" & Uri.EscapeDataString(Body)
         End If
         ' ShellExecute returns above 32 on success and 32 or less on failure.
         ReturnValue = ShellExecute(0, "open", TempMailAddress, Nothing, Nothing, SW_SHOW)
