@@ -62,7 +62,7 @@ Public Module ModMain
         StrScheduleWebSite = strWebPath
     End Sub
     Sub ShowWarnMessage()
-        MsgBox("This Schedule does not necessarily reflect the schedule that is recommended by your manufacturer." & vbCrLf & "Please refer to you owners manual for manufacturer recommendations.", 48, "Maintenance Notice:")
+        MsgBox("This Schedule does not necessarily reflect the schedule that is recommended by your manufacturer." & vbCrLf & "Please refer to you owners manual for manufacturer recommendations.", MsgBoxStyle.Exclamation, "Maintenance Notice:")
     End Sub
 #Region " Open Email "
 

@@ -216,17 +216,16 @@ Public Class IDAuto
             For Each xAuto In AutoList
                 val = xAuto.ChildNodes.Item(3).InnerText
                 If val = VinNum Then
-                    ' MsgBox returns 6 for Yes and 7 for No. DefaultButton2 makes No the default,
-                    ' so pressing Enter keeps the record.
+                    ' DefaultButton2 makes No the default, so pressing Enter keeps the record.
                     Dim ConfirmRemove As Long = MsgBox("Are you sure you want to delete VIN# " & val & "?", MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, "Confirm Delete of VIN# " & val)
                     Select Case ConfirmRemove
-                        Case 6
+                        Case MsgBoxResult.Yes
                             xDoc.Item("autos").RemoveChild(xAuto)
                             ' The log file, if there is one, is removed before autos.xml is saved.
                             ' Any error from here on reaches the catch, and the removal is not saved.
                             If Dir(CurDir() & "\logs\" & val & ".txt") <> "" Then Kill(CurDir() & "\logs\" & val & ".txt")
                             MsgBox(val & "# successfully removed.", MsgBoxStyle.OkOnly + MsgBoxStyle.Information)
-                        Case 7
+                        Case MsgBoxResult.No
                             ' Leaves without saving, so no change from this call is written.
                             Exit Sub
                     End Select
