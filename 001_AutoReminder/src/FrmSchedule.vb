@@ -37,13 +37,11 @@ Public Class FrmSchedule
         LblMileage.Text = StrSchedText
         ShowWarnMessage()
         Me.Text = "Scheduled Maintenance for " & CStr(IntMileage) & " Miles"
-        Dim obj As Object
         With schedAutos
             .OpenSchedule()
             ' Each list entry's first attribute value becomes one item, in list order.
             For Each .xMileage In .MileageList
-                obj = .xMileage.Attributes(0).Value
-                CmbMileage.Items.Add(obj)
+                CmbMileage.Items.Add(.xMileage.Attributes(0).Value)
             Next
         End With
         ' In a DropDownList, setting Text selects only a matching item, which raises

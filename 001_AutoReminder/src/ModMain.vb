@@ -47,7 +47,7 @@ Public Module ModMain
         Try
             xmlDoc.Load("settings.xml")
         Catch
-            MsgBox(CStr(Err.Number) & vbCrLf & Err.Description)
+            MsgBox(Err.Number & vbCrLf & Err.Description)
             Exit Sub
         End Try
         ' Settings are read by position: the first child of the root, with its attributes in the

@@ -278,7 +278,7 @@ Public Class IDAuto
     End Function
 
     Public Sub OpenSchedule()
-        Dim xDoc As Object = New Xml.XmlDocument
+        Dim xDoc As New Xml.XmlDocument
         xDoc.XmlResolver = Nothing
         xDoc.Load("schedule.xml")
         MileageList = xDoc.DocumentElement.ChildNodes

@@ -42,9 +42,8 @@ Public Class FrmTray
     End Sub
 
     Private Sub CheckReminders()
-        Dim TmpShell As Integer
         Me.Visible = False
-        If Today > DtmDate Then TmpShell = Shell("autoreminder.exe", AppWinStyle.NormalFocus)
+        If Today > DtmDate Then Shell("autoreminder.exe", AppWinStyle.NormalFocus)
         DtmDate = Today
     End Sub
 
@@ -54,9 +53,7 @@ Public Class FrmTray
         Dim thisProcname As String = Process.GetCurrentProcess.ProcessName
         ' GetProcessesByName also returns this process, so UBound above 0 means another copy is
         ' running.
-        Dim CountProc As Integer = If(UBound(Process.GetProcessesByName(thisProcname)) > 0, 1, 0)
-
-        If CountProc = 1 Then
+        If UBound(Process.GetProcessesByName(thisProcname)) > 0 Then
             MsgBox("Reminder is already running.", MsgBoxStyle.Critical, Assembly.GetExecutingAssembly.GetName.Name)
             End
         End If

@@ -28,15 +28,13 @@ Module ModMain
         Try
             XmlDoc.Load("settings.xml")
         Catch
-            MsgBox(CType(Err.Number, String) & vbCrLf & Err.Description)
+            MsgBox(Err.Number & vbCrLf & Err.Description)
             Exit Sub
         End Try
-        Dim MyNode As XmlNode
         Dim SubNode As XmlNode
         ' Settings are read by position: first child of the root, attributes in order logo, index
         ' path, web path, registered. Reordering them in settings.xml shifts every value.
-        MyNode = CType(XmlDoc.DocumentElement.ChildNodes.Item(0), XmlNode)
-        SubNode = MyNode
+        SubNode = XmlDoc.DocumentElement.ChildNodes.Item(0)
 
         StrLogo = SubNode.Attributes().Item(0).InnerXml
         StrIndexPath = SubNode.Attributes().Item(1).InnerXml

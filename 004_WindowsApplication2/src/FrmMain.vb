@@ -97,7 +97,6 @@ Public Class FrmMain
     End Sub
 
     Private Sub CmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdSave.Click
-        Dim MyBool As Boolean = True
         If TxtVin.Text = "" Then
             MsgBox("You need to enter a valid VIN Number to create a record.", MsgBoxStyle.Exclamation, "Trans-Roster Error")
             Exit Sub
@@ -117,7 +116,7 @@ Public Class FrmMain
 
         ' BoolNew is set by CmdAdd or an empty list; a save clears it so the next save updates
         ' instead.
-        If BoolNew = MyBool Then
+        If BoolNew Then
             BoolNew = False
             Autos.VinNumber = TxtVin.Text
             Autos.AddAuto()
@@ -193,25 +192,19 @@ Public Class FrmMain
 
     End Sub
     Private Sub LoadMakes()
-        Dim StrUCase As Object
-
         CmbMakes.Items.Clear()
 
         For Each Autos.xMake In Autos.MakeList
-            StrUCase = Autos.xMake.ChildNodes.Item(0).InnerText
-            CmbMakes.Items.Add(UCase(StrUCase))
+            CmbMakes.Items.Add(UCase(Autos.xMake.ChildNodes.Item(0).InnerText))
 
         Next
     End Sub
     Private Sub LoadModels()
-        Dim StrUCase As Object
-
         CmbModels.Items.Clear()
 
         For Each Autos.xModel In Autos.ModelList
 
-            StrUCase = Autos.xModel.ChildNodes.Item(0).InnerText
-            CmbModels.Items.Add(UCase(StrUCase))
+            CmbModels.Items.Add(UCase(Autos.xModel.ChildNodes.Item(0).InnerText))
 
         Next
         ' Needs at least one model for the chosen make, or setting the index throws.
