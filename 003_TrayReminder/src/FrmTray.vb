@@ -47,7 +47,7 @@ Public Class FrmTray
         DtmDate = Today
     End Sub
 
-    Private Sub FrmAutoRemind_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FrmTray_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Call GetSettings()
         Dim thisProcname As String = Process.GetCurrentProcess.ProcessName

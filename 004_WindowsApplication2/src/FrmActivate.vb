@@ -15,11 +15,11 @@ Public Class FrmActivate
     End Sub
 
 #End Region
-    Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblWeb.LinkClicked
+    Private Sub lblWeb_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblWeb.LinkClicked
         System.Diagnostics.Process.Start(Me.lblWeb.Text)
     End Sub
 
-    Private Sub FrmRegistration_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FrmActivate_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.strOriginalPath = ModMain.strWebPath
         ModMain.strWebPath = "http://www.rosterpublisher.example/transroster"
         Dim xmlDoc As New Xml.XmlDocument
@@ -36,7 +36,7 @@ Public Class FrmActivate
         xmlDoc = Nothing
     End Sub
     Private Sub AddXML(ByRef inXmlNode As XmlNode, ByRef cmb As ComboBox)
-        'Fill a comboplease
+        'Fill a combo
         Dim insXmlNode As XmlNode
         Dim i As Long
         Dim strNodeValue As String
