@@ -15,11 +15,9 @@ Public Class IDAuto
     Private StrModel As String
     Private StrVinNumber As String
     Private DtmNextServiceDate As Date
-    Private DtmDate As Date
     Private LngMiles As Long
     Private LngNextMiles As Long
-    Private BoolCheck As Boolean
-    Private IntMilesTillNext As Integer
+    Private BoolServiceComplete As Boolean
     Private IntDiff As Integer
     Private IntDifDays As Integer
     Private IntDateAdd As Integer
@@ -27,7 +25,6 @@ Public Class IDAuto
     Public xMake As xml.XmlNode
     Public xModel As xml.XmlNode
     Public xMileage As xml.XmlNode
-    Private intCount As Integer
     ''' <summary>
     ''' Properties are typed Object, and each setter converts implicitly. Text that cannot be
     ''' converted, such as a non-numeric year, raises an error here.
@@ -98,10 +95,10 @@ Public Class IDAuto
     End Property
     Public Property ServiceComplete() As Object
         Get
-            Return BoolCheck
+            Return BoolServiceComplete
         End Get
         Set(ByVal Value As Object)
-            BoolCheck = Value
+            BoolServiceComplete = Value
         End Set
     End Property
 
