@@ -1,6 +1,6 @@
 Imports System.Xml
 
-''' <summary>Activation (T11): FrmActivate as transroster shows it at start, with the stand-in web server.</summary>
+''' <summary>Activation: FrmActivate as transroster shows it at start, with the stand-in web server.</summary>
 Public Class ActivationTests
 
     ''' <summary>
@@ -22,7 +22,7 @@ Public Class ActivationTests
     <Theory>
     <InlineData("Boise Auto Care", "http://www.boiseautocare.example/transroster")>
     <InlineData("Roster Auto Club", "http://www.rosterautoclub.example/transroster")>
-    Public Sub T11_ActivateNowTakesTheAffiliatesSettings(ByVal Affiliate As String, ByVal WebPath As String)
+    Public Sub ActivateNowTakesTheAffiliatesSettings(ByVal Affiliate As String, ByVal WebPath As String)
         Dim Folder As String = LayFolder()
         Using Answers As New Dialogs
             Dim Main = Activate(Affiliate, Answers)
@@ -39,7 +39,7 @@ Public Class ActivationTests
     <Theory>
     <InlineData("", "No Affiliate Selected, Please Verify your city and state.")>
     <InlineData("Treasure Valley Lube", "Unable to locate affilliate settings. Default settings will apply.")>
-    Public Sub T11_ActivationMistakesKeepTheSettings(ByVal Affiliate As String, ByVal Message As String)
+    Public Sub ActivationMistakesKeepTheSettings(ByVal Affiliate As String, ByVal Message As String)
         Dim Folder As String = LayFolder()
         Dim Before As String = File.ReadAllText(Path.Combine(Folder, "settings.xml"))
         Using Answers As New Dialogs
@@ -51,7 +51,7 @@ Public Class ActivationTests
     End Sub
 
     <Fact>
-    Public Sub T11_CancelRestoresTheWebPath()
+    Public Sub CancelRestoresTheWebPath()
         LayFolder()
         Using Answers As New Dialogs
             Dim Main = OpenMain(Answers)
@@ -62,7 +62,7 @@ Public Class ActivationTests
     End Sub
 
     <Fact>
-    Public Sub T11_WithoutTheSiteActivationIsDisabled()
+    Public Sub WithoutTheSiteActivationIsDisabled()
         LayFolder()
         Offline(Sub()
                     Using Answers As New Dialogs(DialogResult.OK)

@@ -4,7 +4,7 @@ Imports System.Xml
 Public Class MainWindowTests
 
     <Fact>
-    Public Sub T4_AddSavesTheAutoAndWritesItsLogHeader()
+    Public Sub AddSavesTheAutoAndWritesItsLogHeader()
         Dim Folder As String = LayFolder()
         Using Answers As New Dialogs
             Dim Main = OpenMain(Answers)
@@ -38,7 +38,7 @@ Public Class MainWindowTests
     <InlineData("TxtYear", "two", "Invalid Entry, check values before saving this record.")>
     <InlineData("TxtMiles", "12k", "Invalid Entry, check values before saving this record.")>
     <InlineData("TxtAverage", "", "Invalid Entry, check values before saving this record.")>
-    Public Sub T4_SaveRefusesAMistake(ByVal Field As String, ByVal Value As String, ByVal Message As String)
+    Public Sub SaveRefusesAMistake(ByVal Field As String, ByVal Value As String, ByVal Message As String)
         Dim Folder As String = LayFolder()
         Using Answers As New Dialogs
             Dim Main = OpenMain(Answers)
@@ -56,7 +56,7 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub T1_OpenListsTheAutosAndMakesAndShowsTheFirst()
+    Public Sub OpenListsTheAutosAndMakesAndShowsTheFirst()
         LayFolder(AutoXml("VIN1", 12000, 40, Today, 15000) & AutoXml("VIN2", 31000, 20, Today, 35000))
         Using Answers As New Dialogs
             Dim Main = OpenMain(Answers)
@@ -73,7 +73,7 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub T2_PickingAMakeListsItsModels()
+    Public Sub PickingAMakeListsItsModels()
         LayFolder()
         Using Answers As New Dialogs
             Dim Main = OpenMain(Answers)
@@ -84,7 +84,7 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub T3_TypingInTheMakeBoxCompletesIt()
+    Public Sub TypingInTheMakeBoxCompletesIt()
         LayFolder()
         Using Answers As New Dialogs
             Dim Main = OpenMain(Answers)
@@ -102,7 +102,7 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub T5_SelectingAnAutoCarriesItsMileageForward()
+    Public Sub SelectingAnAutoCarriesItsMileageForward()
         Dim Folder As String = LayFolder(AutoXml("VIN1", 12000, 40, Today, 15000) & AutoXml("VIN2", 12000, 40, Today.AddDays(-10), 15000))
         Using Answers As New Dialogs
             Dim Main = OpenMain(Answers)
@@ -120,7 +120,7 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub T6_SavingAnEditedAutoUpdatesItsRecordUnderTheOldVin()
+    Public Sub SavingAnEditedAutoUpdatesItsRecordUnderTheOldVin()
         Dim Folder As String = LayFolder(AutoXml("VIN1", 12000, 40, Today, 15000) & AutoXml("VIN2", 31000, 20, Today, 35000))
         Using Answers As New Dialogs
             Dim Main = OpenMain(Answers)
@@ -143,7 +143,7 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub T7_DeleteAsksFirst()
+    Public Sub DeleteAsksFirst()
         Dim Folder As String = LayFolder(AutoXml("VIN1", 12000, 40, Today, 15000) & AutoXml("VIN2", 31000, 20, Today, 35000))
         Dim Log As String = Path.Combine(Folder, "logs", "VIN1.txt")
         File.WriteAllText(Log, "log")
@@ -175,7 +175,7 @@ Public Class MainWindowTests
     <Theory>
     <InlineData(True, "Scheduled Maintenance for 15000 Miles")>
     <InlineData(False, "Scheduled Maintenance for 5000 Miles")>
-    Public Sub T9_ScheduleOpensAtTheServiceMiles(ByVal WithAuto As Boolean, ByVal Title As String)
+    Public Sub ScheduleOpensAtTheServiceMiles(ByVal WithAuto As Boolean, ByVal Title As String)
         LayFolder(If(WithAuto, AutoXml("VIN1", 12000, 40, Today, 15000), ""))
         Using Answers As New Dialogs
             Dim Main = OpenMain(Answers)

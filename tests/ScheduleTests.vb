@@ -1,6 +1,6 @@
 Imports System.Reflection
 
-''' <summary>The schedule window (S1-S3) and autoreminder's check (R1), with the stand-in web server.</summary>
+''' <summary>The schedule window and autoreminder's check, with the stand-in web server.</summary>
 Public Class ScheduleTests
     Private Const Notice As String = "This Schedule does not necessarily reflect the schedule that is recommended by your manufacturer." & vbCrLf & "Please refer to you owners manual for manufacturer recommendations."
 
@@ -24,7 +24,7 @@ Public Class ScheduleTests
     End Sub
 
     <Fact>
-    Public Sub S1_OpensOnTheDownloadedScheduleAtTheMileage()
+    Public Sub OpensOnTheDownloadedScheduleAtTheMileage()
         Dim Folder As String = LayFolder()
         Using Answers As New Dialogs(DialogResult.OK)
             Dim Schedule = OpenSchedule(30000)
@@ -42,7 +42,7 @@ Public Class ScheduleTests
     End Sub
 
     <Fact>
-    Public Sub S1_OfflineKeepsTheOldSchedule()
+    Public Sub OfflineKeepsTheOldSchedule()
         Dim Folder As String = LayFolder()
         Dim Before As String = File.ReadAllText(Path.Combine(Folder, "schedule.xml"))
         Offline(Sub()
@@ -57,7 +57,7 @@ Public Class ScheduleTests
     End Sub
 
     <Fact>
-    Public Sub S2_ChoosingAMileageShowsItsCheckSheet()
+    Public Sub ChoosingAMileageShowsItsCheckSheet()
         LayFolder()
         Using Answers As New Dialogs(DialogResult.OK)
             Dim Schedule = OpenSchedule(30000)
@@ -69,7 +69,7 @@ Public Class ScheduleTests
     End Sub
 
     <Fact>
-    Public Sub S3_ToolbarGoesBackForwardHomeAndPrints()
+    Public Sub ToolbarGoesBackForwardHomeAndPrints()
         LayFolder()
         Using Answers As New Dialogs(DialogResult.OK)
             Dim Schedule = OpenSchedule(30000)
@@ -100,7 +100,7 @@ Public Class ScheduleTests
     End Sub
 
     <Fact>
-    Public Sub R1_TheScheduleOpensForEachAutoDue()
+    Public Sub TheScheduleOpensForEachAutoDue()
         Dim Due1 As String = AutoXml("VIN1", 12000, 40, Today.AddDays(-100), 15000)
         Dim NotDue As String = AutoXml("VIN2", 31000, 20, Today, 35000)
         Dim Due3 As String = AutoXml("VIN3", 28000, 40, Today.AddDays(-60), 30000)

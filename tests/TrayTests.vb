@@ -1,6 +1,6 @@
 Imports System.Reflection
 
-''' <summary>The tray program (Y1-Y3), run in a folder that holds the real builds.</summary>
+''' <summary>The tray program, run in a folder that holds the real builds.</summary>
 Public Class TrayTests
 
     ''' <summary>The processes whose command line names the program given, as Mono names them all after itself.</summary>
@@ -28,7 +28,7 @@ Public Class TrayTests
     End Function
 
     <Fact>
-    Public Sub Y1_Y2_Y3_TheTrayRunsTheRemindersAndTransRoster()
+    Public Sub TheTrayRunsTheRemindersAndTransRoster()
         ' An auto due keeps each autoreminder.exe open on its schedule window.
         LayFolder(AutoXml("VIN1", 12000, 40, Today.AddDays(-100), 15000))
         Dim Tray As New TrayReminder.FrmTray
@@ -42,7 +42,7 @@ Public Class TrayTests
             Loop
             Assert.InRange((Now - Shown).TotalSeconds, 1.5, 5)
 
-            ' Y2: the day changes.
+            ' The day changes.
             Tray.GetType().GetField("DtmDate", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(Tray, Today.AddDays(-1))
             Threading.Thread.Sleep(300)
             Pump()
@@ -60,7 +60,7 @@ Public Class TrayTests
     End Sub
 
     <Fact>
-    Public Sub Y1_TheTrayStartsWhenItsSettingsCannotBeRead()
+    Public Sub TheTrayStartsWhenItsSettingsCannotBeRead()
         File.Delete(Path.Combine(LayFolder(), "settings.xml"))
         Dim Tray As New TrayReminder.FrmTray
         Using Answers As New Dialogs(DialogResult.OK)
@@ -90,7 +90,7 @@ Public Class TrayTests
     End Function
 
     <Fact>
-    Public Sub Y1_ASecondCopySaysSoAndEnds()
+    Public Sub ASecondCopySaysSoAndEnds()
         Dim Folder As String = LayFolder()
         Dim First As Process = StartTray(Folder)
         Dim Second As Process = Nothing
